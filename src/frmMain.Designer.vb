@@ -5,6 +5,8 @@ Partial Class frmMain
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             If Not (components Is Nothing) Then
+                ' Under Mono a tray icon disposed while shown keeps the process from exiting.
+                icoMain.Visible = False
                 components.Dispose()
             End If
         End If

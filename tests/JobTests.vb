@@ -158,14 +158,17 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub QuitEndsTheProgram()
+    Public Sub QuitEndsTheProgramAndItsTrayIcon()
+        Dim Form As frmMain = Nothing
         Dim Quit As New Timer With {.Interval = 200}
         AddHandler Quit.Tick, Sub()
                                   Quit.Stop()
-                                  Application.OpenForms.OfType(Of frmMain).Single.mnuQuit.PerformClick()
+                                  Form = Application.OpenForms.OfType(Of frmMain).Single
+                                  Form.mnuQuit.PerformClick()
                               End Sub
         Quit.Start()
         frmMain.Main()
-        Assert.Empty(Application.OpenForms.OfType(Of frmMain))
+        Assert.True(Form.IsDisposed)
+        Assert.False(Form.icoMain.Visible)
     End Sub
 End Class
