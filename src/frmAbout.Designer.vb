@@ -1,19 +1,6 @@
 Partial Class frmAbout
     Inherits System.Windows.Forms.Form
 
-    'Form overrides dispose to clean up the component list.
-    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing Then
-            If Not (components Is Nothing) Then
-                components.Dispose()
-            End If
-        End If
-        MyBase.Dispose(disposing)
-    End Sub
-
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
-
     Friend WithEvents lblAbout As System.Windows.Forms.Label
     Friend WithEvents btnOK As System.Windows.Forms.Button
 
