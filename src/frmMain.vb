@@ -86,6 +86,7 @@ Public Class frmMain
                 BackgroundBMP = New Bitmap(BackgroundLoaded)
                 BackgroundLoaded.Dispose()
                 picMain.BackgroundImage = BackgroundBMP.GetThumbnailImage(160, 120, Nothing, System.IntPtr.Zero)
+                BackgroundBMP.Dispose()
             Catch
                 MessageBox.Show("Cannot load """ & Background & """" & ".", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 picMain.BackgroundImage = imgMain.Images(0)
@@ -255,9 +256,9 @@ Public Class frmMain
         If tmrRescue.Enabled = True Then
             ' A second show request within one second, while tmrRescue runs, centres the window on
             ' its screen. 83 and 71 are half of 166 by 142. For example, a 1920 by 1040 working
-            ' area gives Left 877 and Top 449.
-            Me.Left = (System.Windows.Forms.Screen.FromControl(Me).WorkingArea.Width / 2) - 83
-            Me.Top = (System.Windows.Forms.Screen.FromControl(Me).WorkingArea.Height / 2) - 71
+            ' area at 0, 0 gives Left 877 and Top 449.
+            Me.Left = System.Windows.Forms.Screen.FromControl(Me).WorkingArea.Left + (System.Windows.Forms.Screen.FromControl(Me).WorkingArea.Width / 2) - 83
+            Me.Top = System.Windows.Forms.Screen.FromControl(Me).WorkingArea.Top + (System.Windows.Forms.Screen.FromControl(Me).WorkingArea.Height / 2) - 71
             tmrRescue.Enabled = False
         Else : tmrRescue.Enabled = True
         End If
@@ -322,7 +323,10 @@ Public Class frmMain
             FilenameLoaded = New Bitmap(OpenFileDialog1.FileName)
             Filename = New Bitmap(FilenameLoaded)
             FilenameLoaded.Dispose()
+            Dim Replaced As Image = picMain.BackgroundImage
             picMain.BackgroundImage = Filename.GetThumbnailImage(160, 120, Nothing, System.IntPtr.Zero)
+            Filename.Dispose()
+            Replaced.Dispose()
         Catch
             MessageBox.Show("Cannot load image.", Me.Text(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub

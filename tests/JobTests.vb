@@ -154,7 +154,7 @@ Public Class JobTests
         Form.Location = New Point(0, 0)
         Form.mnuShow.PerformClick()
         Dim Area As Rectangle = Screen.FromControl(Form).WorkingArea
-        Assert.Equal(New Point(Area.Width \ 2 - 83, Area.Height \ 2 - 71), Form.Location)
+        Assert.Equal(New Point(Area.Left + Area.Width \ 2 - 83, Area.Top + Area.Height \ 2 - 71), Form.Location)
     End Sub
 
     <Fact>
