@@ -24,7 +24,7 @@ Public Class frmMain
     ''' tmrMain polls the flag on the UI thread because SynchronizingObject is the form. SetToYes
     ''' clears the flag, so each setting of it is acted on once.
     ''' </summary>
-    Private Sub Timer1_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrMain.Elapsed
+    Private Sub tmrMain_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrMain.Elapsed
         If GodDetected Then SetToYes()
     End Sub
 
@@ -374,7 +374,7 @@ Public Class frmMain
         sender.Checked = True
     End Sub
 
-    Private Sub mnuBackLegoGodClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBackLegoGod.Click
+    Private Sub mnuBackLegoGod_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBackLegoGod.Click
         picMain.BackgroundImage = imgMain.Images(5)
         SaveSetting("Vitual God Detector", "Settings", "Background", 5)
         UncheckAll()
