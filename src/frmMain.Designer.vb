@@ -39,7 +39,7 @@ Partial Class frmMain
     Friend WithEvents mnuBackDBJesus As System.Windows.Forms.MenuItem
     Friend WithEvents mnuBackCustom As System.Windows.Forms.MenuItem
     Friend WithEvents mnuBackDefault As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuCapion As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCaption As System.Windows.Forms.MenuItem
     Friend WithEvents mnuMin As System.Windows.Forms.MenuItem
     Friend WithEvents mnuMain As System.Windows.Forms.ContextMenu
     Friend WithEvents mnuBackFSM As System.Windows.Forms.MenuItem
@@ -68,7 +68,7 @@ Partial Class frmMain
         Me.mnuTest = New System.Windows.Forms.MenuItem
         Me.mnuHelp = New System.Windows.Forms.MenuItem
         Me.H1 = New System.Windows.Forms.MenuItem
-        Me.mnuCapion = New System.Windows.Forms.MenuItem
+        Me.mnuCaption = New System.Windows.Forms.MenuItem
         Me.mnuBack = New System.Windows.Forms.MenuItem
         Me.mnuBackFSM = New System.Windows.Forms.MenuItem
         Me.mnuBackLegoGod = New System.Windows.Forms.MenuItem
@@ -144,7 +144,7 @@ Partial Class frmMain
         '
         'mnuMain
         '
-        Me.mnuMain.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuTest, Me.mnuHelp, Me.H1, Me.mnuCapion, Me.mnuBack, Me.H3, Me.mnuMin, Me.mnuAlwaysOnTop, Me.mnuSave, Me.H2, Me.mnuShow, Me.mnuQuit})
+        Me.mnuMain.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuTest, Me.mnuHelp, Me.H1, Me.mnuCaption, Me.mnuBack, Me.H3, Me.mnuMin, Me.mnuAlwaysOnTop, Me.mnuSave, Me.H2, Me.mnuShow, Me.mnuQuit})
         '
         'mnuTest
         '
@@ -161,10 +161,10 @@ Partial Class frmMain
         Me.H1.Index = 2
         Me.H1.Text = "-"
         '
-        'mnuCapion
+        'mnuCaption
         '
-        Me.mnuCapion.Index = 3
-        Me.mnuCapion.Text = "&Change Caption"
+        Me.mnuCaption.Index = 3
+        Me.mnuCaption.Text = "&Change Caption"
         '
         'mnuBack
         '

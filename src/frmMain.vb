@@ -397,7 +397,7 @@ Public Class frmMain
         Next
     End Sub
 
-    Private Sub mnuCapion_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCapion.Click
+    Private Sub mnuCaption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCaption.Click
         ' InputBox returns an empty string on Cancel, so cancelling and entering nothing both keep
         ' the current name.
         Dim DetectWhoBox As String = InputBox("Whom do you wish to detect?", Me.Text, "God")

@@ -69,7 +69,7 @@ Public Class JobTests
                    Asked = Box.Controls.OfType(Of Label).First.Text
                    Type("Thor")(Box)
                End Sub, Note(Said))
-        Form.mnuCapion.PerformClick()
+        Form.mnuCaption.PerformClick()
         Assert.Equal("Whom do you wish to detect?", Asked)
         Assert.Equal("Virtual Thor Detector", Form.Text)
         Assert.Equal("Thor", GetSetting(AppName, "Settings", "DetectWho"))

@@ -48,7 +48,7 @@ Public Class RuleTests
         Dim Form As frmMain = StartMain()
         Dim Said As New List(Of String)
         Answer(Type(""), Note(Said))
-        Form.mnuCapion.PerformClick()
+        Form.mnuCaption.PerformClick()
         Assert.Empty(Said)
         Assert.Equal("Virtual Odin Detector", Form.Text)
         Assert.Equal("Odin", GetSetting(AppName, "Settings", "DetectWho"))
