@@ -317,15 +317,15 @@ Public Class frmMain
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
         Dim FilenameLoaded As Bitmap
-        Dim Filename As Bitmap
+        Dim FilenameBMP As Bitmap
 
         Try
             FilenameLoaded = New Bitmap(OpenFileDialog1.FileName)
-            Filename = New Bitmap(FilenameLoaded)
+            FilenameBMP = New Bitmap(FilenameLoaded)
             FilenameLoaded.Dispose()
             Dim Replaced As Image = picMain.BackgroundImage
-            picMain.BackgroundImage = Filename.GetThumbnailImage(160, 120, Nothing, System.IntPtr.Zero)
-            Filename.Dispose()
+            picMain.BackgroundImage = FilenameBMP.GetThumbnailImage(160, 120, Nothing, System.IntPtr.Zero)
+            FilenameBMP.Dispose()
             Replaced.Dispose()
         Catch
             MessageBox.Show("Cannot load image.", Me.Text(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
