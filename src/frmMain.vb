@@ -231,7 +231,7 @@ Public Class frmMain
     Private Sub tmrTest_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrTest.Elapsed
         tmrTest.Enabled = False
         SetToNo()
-        MessageBox.Show("Test Complete.", Me.Text(), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("Test Complete.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         SetToNo()
     End Sub
 
@@ -328,7 +328,7 @@ Public Class frmMain
             FilenameBMP.Dispose()
             Replaced.Dispose()
         Catch
-            MessageBox.Show("Cannot load image.", Me.Text(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show("Cannot load image.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End Try
         ' The path is saved only after it loads. A full path is never under three characters, so
@@ -404,7 +404,7 @@ Public Class frmMain
         If DetectWhoBox = "" Then Exit Sub
         DetectWho = DetectWhoBox
         SetPrayer()
-        MessageBox.Show("Your prayer now reads:" + vbCrLf & Prayer, Me.Text(), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("Your prayer now reads:" + vbCrLf & Prayer, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>
